@@ -1,0 +1,93 @@
+Imports System.Drawing.Printing
+Imports MyBarcode
+
+Public Class Form1
+
+    Dim pageNumber As Integer = 1
+    Dim numberOfPages As Integer = 1
+    Dim i As Integer = 0
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Try
+            ' Any exception raised while setting Value is shown as a message instead of escaping
+            ' the handler.
+            EaN13Barcode1.Value = TextBox1.Text
+            MessageBox.Show("The Check Sum is : " & EaN13Barcode1.CheckSum.ToString)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Button2.BackColor = ColorDialog1.Color
+            EaN13Barcode1.BackColor = ColorDialog1.Color
+        End If
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Button3.BackColor = ColorDialog1.Color
+            EaN13Barcode1.ForeColor = ColorDialog1.Color
+        End If
+
+    End Sub
+
+    Private Sub chbShowText_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbShowText.CheckedChanged
+        EaN13Barcode1.ShowBarcodeText = chbShowText.Checked
+    End Sub
+
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+
+        ' Read on every page. nudPages has a minimum of 1, so at least one page prints.
+        numberOfPages = Int32.Parse(nudPages.Value.ToString)
+        Dim y As Integer = 20
+        Dim x As Integer = 10
+        Dim ii As Integer = 0
+        Dim jj As Integer
+        Dim rc As Rectangle
+        ' Fills 4 columns by 7 rows, 28 copies per page, each cell the control's on-screen size.
+        ' At 244x180 the columns start at x = 10, 254, 498 and 742.
+        Do While ii <= 3
+            jj = 0
+            Do While jj <= 6
+                rc = New Rectangle(x, y, EaN13Barcode1.Width, EaN13Barcode1.Height)
+                EaN13Barcode1.PrintToGraphics(e.Graphics, rc)
+                y = y + EaN13Barcode1.Height
+                jj += 1
+            Loop
+            x += EaN13Barcode1.Width
+            y = 20
+            ii += 1
+        Loop
+
+        ' PrintPage runs once per page while HasMorePages is True. pageNumber lives on the form,
+        ' so it is reset to 1 on the last page, letting the next print or preview start again at
+        ' page one.
+        If (pageNumber < numberOfPages) Then
+            e.HasMorePages = True
+            i = i + 1
+            pageNumber = pageNumber + 1
+        Else
+            e.HasMorePages = False
+            pageNumber = 1
+        End If
+    End Sub
+
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        If Me.PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
+            Me.PrintDocument1.Print()
+        End If
+    End Sub
+
+    Private Sub btnPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPreview.Click
+        PrintPreviewDialog1 = New PrintPreviewDialog()
+        PrintPreviewDialog1.Document = PrintDocument1
+        PrintPreviewDialog1.Show()
+    End Sub
+
+    Private Sub chbShowCheckSum_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbShowCheckSum.CheckedChanged
+        EaN13Barcode1.ShowCheckSum = chbShowCheckSum.Checked
+    End Sub
+End Class
