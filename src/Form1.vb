@@ -77,6 +77,8 @@ Public Class Form1
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         If Me.PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Me.PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
+            ' A preview leaves its own controller on the document under Mono; print to the printer again.
+            Me.PrintDocument1.PrintController = New StandardPrintController()
             Me.PrintDocument1.Print()
         End If
     End Sub
