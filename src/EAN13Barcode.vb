@@ -112,16 +112,21 @@ Namespace Global.MyBarcode
             Dim perDot As Single = perMm * 25.4F / g.DpiX
             ' A module, and the left edge, cover whole device dots, so that all bars keep their ratios.
             Dim w As Single = Math.Max(1, Math.Round(_barWidth * g.DpiX / 25.4)) * perDot
-            Dim text As String = If(_showCheckSum, _value & CheckSum, _value)
-            Dim textHeight As Single = If(_showBarcodeText, g.MeasureString(text, Font).Height, 0)
-            ' The bars leave five modules above and below them, and room for the text.
-            Dim h As Single = If(_barHeight > 0, CSng(_barHeight) * perMm, rc.Height - 10 * w - textHeight)
             Dim bits As String = Modules()
             Dim left As Single = CSng(Math.Round((rc.Left + (rc.Width - bits.Length * w) / 2) / perDot)) * perDot
             Dim top As Single = rc.Top + 5 * w
 
-            Using back As New SolidBrush(BackColor), fore As New SolidBrush(ForeColor), _
-                  format As New StringFormat()
+            ' The text is a path, placed like the bars: Mono's printing puts drawn strings off their points.
+            Using back As New SolidBrush(BackColor), fore As New SolidBrush(ForeColor), textPath As New Drawing2D.GraphicsPath()
+                If _showBarcodeText Then
+                    textPath.AddString(If(_showCheckSum, _value & CheckSum, _value), Font.FontFamily, Font.Style, _
+                        Font.SizeInPoints * perMm * 25.4F / 72, PointF.Empty, StringFormat.GenericDefault)
+                End If
+                Dim box As RectangleF = textPath.GetBounds()
+                ' The bars leave five modules above and below them, and three more above the text.
+                Dim h As Single = If(_barHeight > 0, CSng(_barHeight) * perMm, _
+                    rc.Height - 10 * w - If(_showBarcodeText, box.Height + 3 * w, 0))
+
                 g.FillRectangle(back, rc)
                 Dim x As Integer = 0
                 Do While x < bits.Length
@@ -135,8 +140,14 @@ Namespace Global.MyBarcode
                     x += n
                 Loop
                 If _showBarcodeText Then
-                    format.Alignment = StringAlignment.Center
-                    g.DrawString(text, Font, fore, New RectangleF(rc.Left, top + h, rc.Width, textHeight), format)
+                    Using m As New Drawing2D.Matrix()
+                        m.Translate(rc.Left + (rc.Width - box.Width) / 2 - box.Left, top + h + 3 * w - box.Top)
+                        textPath.Transform(m)
+                    End Using
+                    Dim smoothing As Drawing2D.SmoothingMode = g.SmoothingMode
+                    g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+                    g.FillPath(fore, textPath)
+                    g.SmoothingMode = smoothing
                 End If
             End Using
         End Sub

@@ -137,6 +137,8 @@ Public Class Form1Tests
         Dim f As New Form1()
         f.EaN13Barcode1.Value = f.TextBox1.Text
         f.nudPages.Value = 2
+        f.chbShowText.Checked = True
+        f.chbShowCheckSum.Checked = True
         f.PrintDocument1.PrinterSettings = f.PrintDialog1.PrinterSettings
         f.PrintDocument1.Print()
         Dim pdf As String = Nothing
@@ -152,6 +154,10 @@ Public Class Form1Tests
         Dim png As String = Path.GetTempFileName()
         Run("pdftoppm", "-r 300 -f 1 -l 1 -singlefile -png """ & pdf & """ """ & png & """")
         Assert.StartsWith("9780201134476", Run("zbarimg", "-q --raw """ & png & ".png"""))
+        ' The first cell starts at (10, 20) hundredths of an inch; only the text, wider than the bars, reaches 0.3 to 0.6 inch.
+        Using page As New Bitmap(png & ".png")
+            Assert.Contains(Enumerable.Range(90, 90), Function(x) Enumerable.Range(60, 3 * f.EaN13Barcode1.Height).Any(Function(y) page.GetPixel(x, y).GetBrightness() < 0.5))
+        End Using
     End Sub
 
     Private Shared Function Run(ByVal program As String, ByVal arguments As String) As String
