@@ -18,11 +18,17 @@ Public Class Form1Tests
         Return bmp
     End Function
 
-    ' Reads 95 modules of dotsPerModule dots along row y, from the first dark dot right of x.
-    Private Shared Function ReadModules(ByVal bmp As Bitmap, ByVal x As Integer, ByVal y As Integer, Optional ByVal dotsPerModule As Integer = 1) As String
+    ' The first dark dot along row y, from x on.
+    Private Shared Function FirstInk(ByVal bmp As Bitmap, ByVal x As Integer, ByVal y As Integer) As Integer
         Do While bmp.GetPixel(x, y).GetBrightness() > 0.5
             x += 1
         Loop
+        Return x
+    End Function
+
+    ' Reads 95 modules of dotsPerModule dots along row y, from the first dark dot right of x.
+    Private Shared Function ReadModules(ByVal bmp As Bitmap, ByVal x As Integer, ByVal y As Integer, Optional ByVal dotsPerModule As Integer = 1) As String
+        x = FirstInk(bmp, x, y)
         Dim bits As String = ""
         For i As Integer = 0 To 94
             bits &= If(bmp.GetPixel(x + i * dotsPerModule, y).GetBrightness() > 0.5, "0", "1")
@@ -104,10 +110,7 @@ Public Class Form1Tests
         Dim bc As New EAN13Barcode() With {.Size = New Size(300, 100), .BarWidth = 0.66, .BarHeight = 10, .Value = "978020113447"}
         Dim bmp As Bitmap = Render(bc)
         Assert.Equal(Modules978, ReadModules(bmp, 0, 30, 2))
-        Dim x As Integer = 0
-        Do While bmp.GetPixel(x, 30).GetBrightness() > 0.5
-            x += 1
-        Loop
+        Dim x As Integer = FirstInk(bmp, 0, 30)
         Dim height As Integer = 0
         For y As Integer = 0 To bmp.Height - 1
             If bmp.GetPixel(x, y).GetBrightness() < 0.5 Then height += 1
