@@ -46,17 +46,19 @@ Public Class Form1
         Dim ii As Integer = 0
         Dim jj As Integer
         Dim rc As Rectangle
-        ' Fills 4 columns by 7 rows, 28 copies per page, each cell the control's on-screen size.
-        ' At 244x180 the columns start at x = 10, 254, 498 and 742.
+        ' Fills 4 columns by 7 rows, 28 copies per page, each cell the control's on-screen size, made
+        ' smaller where that grid would pass the page's edges.
+        Dim cellWidth As Integer = Math.Min(EaN13Barcode1.Width, (e.PageBounds.Width - 2 * x) \ 4)
+        Dim cellHeight As Integer = Math.Min(EaN13Barcode1.Height, (e.PageBounds.Height - 2 * y) \ 7)
         Do While ii <= 3
             jj = 0
             Do While jj <= 6
-                rc = New Rectangle(x, y, EaN13Barcode1.Width, EaN13Barcode1.Height)
+                rc = New Rectangle(x, y, cellWidth, cellHeight)
                 EaN13Barcode1.PrintToGraphics(e.Graphics, rc)
-                y = y + EaN13Barcode1.Height
+                y = y + cellHeight
                 jj += 1
             Loop
-            x += EaN13Barcode1.Width
+            x += cellWidth
             y = 20
             ii += 1
         Loop

@@ -123,13 +123,22 @@ Public Class Form1Tests
         Dim f As New Form1()
         f.EaN13Barcode1.Value = f.TextBox1.Text
         f.nudPages.Value = 2
+        f.EaN13Barcode1.Size = New Size(244, 180) ' the designed size, which Mono's scaling of the form makes shorter
         For run As Integer = 1 To 2
             Dim preview As New PreviewPrintController()
             f.PrintDocument1.PrintController = preview
             f.PrintDocument1.Print()
             Dim pages() As PreviewPageInfo = preview.GetPreviewPageInfo()
             Assert.Equal(2, pages.Length)
-            Assert.Equal(Modules978, ReadModules(CType(pages(1).Image, Bitmap), 10, 20 + f.EaN13Barcode1.Height \ 2))
+            Dim page As Bitmap = CType(pages(1).Image, Bitmap)
+            Assert.Equal(Modules978, ReadModules(page, 10, 20 + f.EaN13Barcode1.Height \ 2))
+            ' The 4 columns and 7 rows stay on the page: four whole symbols along the first row, and no ink near the bottom edge.
+            Dim x As Integer = 10
+            For column As Integer = 1 To 4
+                Assert.Equal(Modules978, ReadModules(page, x, 40))
+                x = FirstInk(page, x, 40) + 95
+            Next
+            Assert.DoesNotContain(Enumerable.Range(0, page.Width), Function(px) page.GetPixel(px, page.Height - 10).GetBrightness() < 0.5)
         Next
     End Sub
 
