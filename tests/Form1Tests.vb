@@ -131,8 +131,8 @@ Public Class Form1Tests
             Dim pages() As PreviewPageInfo = preview.GetPreviewPageInfo()
             Assert.Equal(2, pages.Length)
             Dim page As Bitmap = CType(pages(1).Image, Bitmap)
-            Assert.Equal(Modules978, ReadModules(page, 10, 20 + f.EaN13Barcode1.Height \ 2))
-            ' The 4 columns and 7 rows stay on the page: four whole symbols along the first row, and no ink near the bottom edge.
+            ' The second page is drawn too, and its 4 columns and 7 rows stay on it: four whole symbols along the first row,
+            ' and no ink near the bottom edge.
             Dim x As Integer = 10
             For column As Integer = 1 To 4
                 Assert.Equal(Modules978, ReadModules(page, x, 40))
