@@ -5,7 +5,6 @@ Public Class Form1
 
     Dim pageNumber As Integer = 1
     Dim numberOfPages As Integer = 1
-    Dim i As Integer = 0
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
@@ -68,7 +67,6 @@ Public Class Form1
         ' page one.
         If (pageNumber < numberOfPages) Then
             e.HasMorePages = True
-            i = i + 1
             pageNumber = pageNumber + 1
         Else
             e.HasMorePages = False
