@@ -42,24 +42,24 @@ Public Class Form1
         numberOfPages = Int32.Parse(nudPages.Value.ToString)
         Dim y As Integer = 20
         Dim x As Integer = 10
-        Dim ii As Integer = 0
-        Dim jj As Integer
+        Dim column As Integer = 0
+        Dim row As Integer
         Dim rc As Rectangle
         ' Fills 4 columns by 7 rows, 28 copies per page, each cell the control's on-screen size, made
         ' smaller where that grid would pass the page's edges.
         Dim cellWidth As Integer = Math.Min(EaN13Barcode1.Width, (e.PageBounds.Width - 2 * x) \ 4)
         Dim cellHeight As Integer = Math.Min(EaN13Barcode1.Height, (e.PageBounds.Height - 2 * y) \ 7)
-        Do While ii <= 3
-            jj = 0
-            Do While jj <= 6
+        Do While column <= 3
+            row = 0
+            Do While row <= 6
                 rc = New Rectangle(x, y, cellWidth, cellHeight)
                 EaN13Barcode1.PrintToGraphics(e.Graphics, rc)
                 y = y + cellHeight
-                jj += 1
+                row += 1
             Loop
             x += cellWidth
             y = 20
-            ii += 1
+            column += 1
         Loop
 
         ' PrintPage runs once per page while HasMorePages is True. pageNumber lives on the form,
